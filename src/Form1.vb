@@ -71,7 +71,7 @@ Public Class Form1
                             thml(step_kk) = cutdata(dataa, 1)
                             ' A title that begins with "<img" marks the end of the ranked rows, so
                             ' tate is cut back to the rows already read and parsing stops.
-                            data3 = title(step_kk).Substring(0, 4)
+                            data3 = Mid(title(step_kk), 1, 4)
                             If data3 = "<img" Then
                                 tate = step_kk - 1
                                 sw = 0
@@ -266,10 +266,16 @@ Public Class Form1
     End Sub
     Private Function getjuni() As Long
         Dim mos As Long
-        ' Int drops any fraction, so "25.7" gives 25; 0 falls back to 20 rows.
-        mos = CLng(Int(TextBox3.Text))
+        ' Int drops any fraction, so "25.7" gives 25; 0, an empty box or text that is not a
+        ' number falls back to 20 rows, and more than 100 is cut to the 100 slots.
+        If IsNumeric(TextBox3.Text) Then
+            mos = CLng(Int(TextBox3.Text))
+        End If
         If mos = 0 Then
             mos = 20
+        End If
+        If mos > 100 Then
+            mos = 100
         End If
         getjuni = mos
     End Function

@@ -27,20 +27,20 @@ Public Class RankingTests
 
     <Fact>
     Public Sub ランキング取得で順位ごとに表の行ができる()
-        Page = Ranking(3)
+        Page = Ranking(3).Replace(">商品その2<", ">速読<")
         Dim form = Start()
         form.Invoke(Sub()
                         form.TextBox2.Text = "me77"
                         form.Button2.PerformClick()
                     End Sub)
         Assert.Equal({"商品その1|http://www.infotop.jp/item/1|1,980|||http://www.infotop.jp/click.php?aid=me77&iid=501|",
-                      "商品その2|http://www.infotop.jp/item/2|2,980|||http://www.infotop.jp/click.php?aid=me77&iid=502|",
+                      "速読|http://www.infotop.jp/item/2|2,980|||http://www.infotop.jp/click.php?aid=me77&iid=502|",
                       "商品その3|http://www.infotop.jp/item/3|3,980|||http://www.infotop.jp/click.php?aid=me77&iid=503|"}, Grid(form))
     End Sub
 
     <Fact>
-    Public Sub 収集する順位で行数が決まり0なら20位まで()
-        Page = Ranking(25)
+    Public Sub 収集する順位で行数が決まり0や空なら20位で多くても100位まで()
+        Page = Ranking(105)
         Dim form = Start()
         form.Invoke(Sub()
                         form.TextBox3.Text = "2"
@@ -53,6 +53,16 @@ Public Class RankingTests
                     End Sub)
         Assert.Equal(20, Grid(form).Length)
         Assert.StartsWith("商品その20|", Grid(form).Last())
+        form.Invoke(Sub()
+                        form.TextBox3.Text = ""
+                        form.Button2.PerformClick()
+                    End Sub)
+        Assert.Equal(20, Grid(form).Length)
+        form.Invoke(Sub()
+                        form.TextBox3.Text = "150"
+                        form.Button2.PerformClick()
+                    End Sub)
+        Assert.Equal(100, Grid(form).Length)
     End Sub
 
     <Fact>
@@ -62,6 +72,7 @@ Public Class RankingTests
         Dim path = NewPath()
         form.Invoke(Sub()
                         form.TextBox2.Text = "me77"
+                        form.TextBox3.Text = "150"
                         form.Button2.PerformClick()
                         form.RadioButton4.Checked = True
                     End Sub)
