@@ -42,27 +42,19 @@ Public Class RankingTests
     Public Sub 収集する順位で行数が決まり0や空なら20位で多くても100位まで()
         Page = Ranking(105)
         Dim form = Start()
-        form.Invoke(Sub()
-                        form.TextBox3.Text = "2"
-                        form.Button2.PerformClick()
-                    End Sub)
-        Assert.Equal(2, Grid(form).Length)
-        form.Invoke(Sub()
-                        form.TextBox3.Text = "0"
-                        form.Button2.PerformClick()
-                    End Sub)
-        Assert.Equal(20, Grid(form).Length)
+        '収集する順位を入れてランキング取得を押し、表の行を返します
+        Dim rows = Function(count As String) As String()
+                       form.Invoke(Sub()
+                                       form.TextBox3.Text = count
+                                       form.Button2.PerformClick()
+                                   End Sub)
+                       Return Grid(form)
+                   End Function
+        Assert.Equal(2, rows("2").Length)
+        Assert.Equal(20, rows("0").Length)
         Assert.StartsWith("商品その20|", Grid(form).Last())
-        form.Invoke(Sub()
-                        form.TextBox3.Text = ""
-                        form.Button2.PerformClick()
-                    End Sub)
-        Assert.Equal(20, Grid(form).Length)
-        form.Invoke(Sub()
-                        form.TextBox3.Text = "150"
-                        form.Button2.PerformClick()
-                    End Sub)
-        Assert.Equal(100, Grid(form).Length)
+        Assert.Equal(20, rows("").Length)
+        Assert.Equal(100, rows("150").Length)
     End Sub
 
     <Fact>
