@@ -31,15 +31,10 @@ Public Class Form1
 
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        Dim collekshion As HtmlDocument
-        Dim collek As HtmlElementCollection = WebBrowser1.Document.All
-        Dim dataz, data2, data3, data4, data5, data6 As String
-        collekshion = WebBrowser1.Document
-        dataz = collekshion.Body.OuterHtml
-        TextBox1.Text = dataz
+        Dim data3 As String
+        TextBox1.Text = WebBrowser1.Document.Body.OuterHtml
         Dim dataa As String
         Dim i, jj As Long
-        Dim nx As Long
         Dim tate As Long
         'ランキング収集数
         tate = getjuni()
@@ -110,8 +105,6 @@ Public Class Form1
         Dim affiriy As String
         affiriy = "http://www.infotop.jp/click.php?aid=" + TextBox2.Text + "&iid="
 
-        dataa = ""
-
         For jj = 1 To tate
             DataGridView1.Rows.Add(title(jj), thml(jj), kakaku(jj), "", "", affiriy + iid(jj), "")
         Next jj
@@ -120,7 +113,6 @@ Public Class Form1
     Private Function cutdata(data As String, nn As Long) As String
         Dim stp As Long
         Dim sue As Long
-        Dim ss As String
         Select Case nn
             Case 1
                 'リンクタグ
@@ -161,7 +153,6 @@ Public Class Form1
     ''' </summary>
     Private Function FncTagNameSearch(ByVal sName As String, ByVal forms As HtmlElementCollection, ByVal iDepth As Integer) As HtmlElement
 
-        Dim i As Integer
         Dim sTagName As String
         Dim hElmTemp As Object
         Dim hElmList As HtmlElement
@@ -186,7 +177,6 @@ Public Class Form1
                     End If
                 End If
             End If
-            i = i + 1
         Next
         Return Nothing
 
@@ -194,7 +184,6 @@ Public Class Form1
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Dim nx As Long
-        Dim moji As String
         Dim tate As Long
         Dim affiriy As String
         Dim data_moji As String
@@ -223,7 +212,6 @@ Public Class Form1
             Exit Sub
         End If
 
-        moji = TextBox1.Text
         affiriy = "http://www.infotop.jp/click.php?aid=" + TextBox2.Text + "&iid="
         ' Comma stays if no option is checked; a later checked option overrides an earlier one.
         kugiri = ","
@@ -253,8 +241,6 @@ Public Class Form1
             sw.WriteLine(data_moji)
         Next nx
         sw.Close()
-
-        moji = ""
     End Sub
 
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
