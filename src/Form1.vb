@@ -6,7 +6,7 @@ Public Class Form1
     ''' Slots 1 to 100 hold ranks; slot 0 is cleared but never filled by the parser.
     ''' </summary>
     Dim title(100) As String
-    Dim thml(100) As String
+    Dim link(100) As String
     Dim kakaku(100) As String
     Dim iid(100) As String
 
@@ -31,19 +31,19 @@ Public Class Form1
 
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        Dim data3 As String
+        Dim title_head As String
         TextBox1.Text = WebBrowser1.Document.Body.OuterHtml
-        Dim dataa As String
+        Dim line As String
         Dim i, jj As Long
         Dim tate As Long
         'ランキング収集数
         tate = getjuni()
 
-        Dim dataq As New System.IO.StringReader(TextBox1.Text)
+        Dim reader As New System.IO.StringReader(TextBox1.Text)
         '配列を初期化する
         For i = 0 To 100
             title(i) = ""
-            thml(i) = ""
+            link(i) = ""
             kakaku(i) = ""
             iid(i) = ""
         Next i
@@ -54,36 +54,36 @@ Public Class Form1
         step_kk = 1
         i = 1
         DataGridView1.Rows.Clear()
-        Do While dataq.Peek > -1
-            dataa = dataq.ReadLine
+        Do While reader.Peek > -1
+            line = reader.ReadLine
             ' Each row spans three cells in order: i = 1 holds title and link, i = 2 the price, i
             ' = 3 the affiliate id, then it wraps back to 1.
             If sw = 1 Then
                 Select Case i
                     Case 1
-                        If InStr(dataa, "<td") > 0 Then
-                            title(step_kk) = cutdata(dataa, 2)
-                            thml(step_kk) = cutdata(dataa, 1)
+                        If InStr(line, "<td") > 0 Then
+                            title(step_kk) = cutdata(line, 2)
+                            link(step_kk) = cutdata(line, 1)
                             ' A title that begins with "<img" marks the end of the ranked rows, so
                             ' tate is cut back to the rows already read and parsing stops.
-                            data3 = Mid(title(step_kk), 1, 4)
-                            If data3 = "<img" Then
+                            title_head = Mid(title(step_kk), 1, 4)
+                            If title_head = "<img" Then
                                 tate = step_kk - 1
                                 sw = 0
                                 title(step_kk) = ""
-                                thml(step_kk) = ""
+                                link(step_kk) = ""
                             Else
                                 i = 2
                             End If
                         End If
                     Case 2
-                        If InStr(dataa, "<td>") > 0 Then
-                            kakaku(step_kk) = cutdata(dataa, 3)
+                        If InStr(line, "<td>") > 0 Then
+                            kakaku(step_kk) = cutdata(line, 3)
                             i = 3
                         End If
                     Case 3
-                        If InStr(dataa, "<td") > 0 Then
-                            iid(step_kk) = cutdata(dataa, 4)
+                        If InStr(line, "<td") > 0 Then
+                            iid(step_kk) = cutdata(line, 4)
                             i = 1
                             step_kk = step_kk + 1
                             ' Stops once tate rows are filled; with tate = 20, the 20th id moves
@@ -95,18 +95,18 @@ Public Class Form1
                 End Select
             End If
             'ランキング開始行を検出
-            If InStr(dataa, "売り上げランキング") Then
+            If InStr(line, "売り上げランキング") Then
                 ' This check runs after the Select, so the heading line is never parsed as a row
                 ' and parsing begins on the next line.
                 sw = 1
             End If
         Loop
-        dataq.Close()
+        reader.Close()
         Dim affiriy As String
         affiriy = "http://www.infotop.jp/click.php?aid=" + TextBox2.Text + "&iid="
 
         For jj = 1 To tate
-            DataGridView1.Rows.Add(title(jj), thml(jj), kakaku(jj), "", "", affiriy + iid(jj), "")
+            DataGridView1.Rows.Add(title(jj), link(jj), kakaku(jj), "", "", affiriy + iid(jj), "")
         Next jj
 
     End Sub
@@ -237,7 +237,7 @@ Public Class Form1
             End If
             ' Commas are removed from the price, so "1,980" is written as 1980. Seller, author and
             ' keyword are written empty.
-            data_moji = """" & title(nx) & """" & kugiri & thml(nx) & kugiri & Replace(kakaku(nx), ",", "") & kugiri & kugiri & kugiri & affiriy & iid(nx) & kugiri
+            data_moji = """" & title(nx) & """" & kugiri & link(nx) & kugiri & Replace(kakaku(nx), ",", "") & kugiri & kugiri & kugiri & affiriy & iid(nx) & kugiri
             sw.WriteLine(data_moji)
         Next nx
         sw.Close()
@@ -251,18 +251,18 @@ Public Class Form1
 
     End Sub
     Private Function getjuni() As Long
-        Dim mos As Long
+        Dim juni As Long
         ' Int drops any fraction, so "25.7" gives 25; 0, an empty box or text that is not a
         ' number falls back to 20 rows, and more than 100 is cut to the 100 slots.
         If IsNumeric(TextBox3.Text) Then
-            mos = CLng(Int(TextBox3.Text))
+            juni = CLng(Int(TextBox3.Text))
         End If
-        If mos = 0 Then
-            mos = 20
+        If juni = 0 Then
+            juni = 20
         End If
-        If mos > 100 Then
-            mos = 100
+        If juni > 100 Then
+            juni = 100
         End If
-        getjuni = mos
+        getjuni = juni
     End Function
 End Class
