@@ -125,7 +125,7 @@ Public Class Element
     End Sub
 
     Public Property OuterHTML As String Implements IElement.OuterHTML
-    Public ReadOnly Property All As IElementCollection = New ElementCollection() Implements IElement.All
+    Public ReadOnly Property UnusedAll As IElementCollection Implements IElement.All
     Public ReadOnly Property UnusedChildren As IElementCollection Implements IElement.Children
     Public ReadOnly Property UnusedSize As Integer Implements IElement.ClientWidth, IElement.ClientHeight, IElement.ScrollHeight, IElement.ScrollWidth, IElement.OffsetHeight, IElement.OffsetWidth, IElement.OffsetLeft, IElement.OffsetTop
     Public Property UnusedNumber As Integer Implements IElement.ScrollLeft, IElement.ScrollTop, IElement.TabIndex
@@ -168,13 +168,11 @@ Public Class Document
         Else
             Body = New Element(page.Substring(start, finish + "</body>".Length - start))
         End If
-        DocumentElement = New Element(page)
-        DocumentElement.All.Add(Body)
         Me.Url = url
     End Sub
 
     Public ReadOnly Property Body As IElement Implements IDocument.Body
-    Public ReadOnly Property DocumentElement As IElement Implements IDocument.DocumentElement
+    Public ReadOnly Property UnusedDocumentElement As IElement Implements IDocument.DocumentElement
     Public ReadOnly Property Url As String Implements IDocument.Url
 
     Public Event UnusedLoadStopped As EventHandler Implements IDocument.LoadStopped
@@ -202,33 +200,5 @@ Public Class Document
 
     Public Function DocumentHashCode() As Integer Implements IDocument.GetHashCode
         Return GetHashCode()
-    End Function
-End Class
-
-'要素のコレクション: IList の部分は ArrayList のものを使います
-Public Class ElementCollection
-    Inherits ArrayList
-    Implements IElementCollection
-
-    Public Property Element(index As Integer) As IElement Implements IElementCollection.Item
-        Get
-            Return MyBase.Item(index)
-        End Get
-        Set(value As IElement)
-            MyBase.Item(index) = value
-        End Set
-    End Property
-
-    Public Property Node(index As Integer) As INode Implements INodeList.Item
-        Get
-            Return MyBase.Item(index)
-        End Get
-        Set(value As INode)
-            MyBase.Item(index) = value
-        End Set
-    End Property
-
-    Public Overrides Function GetHashCode() As Integer Implements INodeList.GetHashCode, IElementCollection.GetHashCode
-        Return MyBase.GetHashCode()
     End Function
 End Class
